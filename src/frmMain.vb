@@ -80,7 +80,7 @@ Partial Public Class frmMain
 			' "server1:80" gives 8, so the host is "server1" and the port is "80". A line with no
 			' colon gives 0, and Left then throws.
 			intLoc = InStr(strCheckservers(intCount), ":")
-			strHost = Left(strCheckservers(intCount), intLoc - 1)
+			strHost = Microsoft.VisualBasic.Left(strCheckservers(intCount), intLoc - 1)
 			intPort = CInt(Mid(strCheckservers(intCount), intLoc + 1, strCheckservers(intCount).Length - intLoc))
 			blnResult = ExecCheck(strHost, intPort, strAction)
 			LogWrite(strAction)
