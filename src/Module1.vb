@@ -6,7 +6,7 @@ Imports Microsoft.VisualBasic.FileIO
 Module Module1
     '------------------変数の宣言---------------------
     ' 一般変数
-    Public strCheckservers(1) As String                            ' 監視するサーバを格納する
+    Public strCheckservers(0) As String                            ' 監視するサーバを格納する
     ''' <summary>
     ''' Declared as Double despite the prefix, so a fractional interval is kept.
     ''' </summary>
