@@ -1,0 +1,45 @@
+''' <summary>
+''' Runs each test in a process of its own, as the program runs. Under Mono,
+''' Application.StartupPath is the folder of the process's first program, where the program
+''' keeps its files; in the test host that is the host's folder. A process of its own also
+''' starts the program's module variables afresh, and lets End end it.
+''' </summary>
+Module Apart
+    Private blnApart As Boolean
+
+    ' In the test host: runs the calling test again in a process of its own, fails with what it
+    ' wrote if it fails, and returns True. In that process: returns False.
+    Public Function RunApart(ByVal objTest As Object, <Runtime.CompilerServices.CallerMemberName> Optional ByVal strTest As String = Nothing) As Boolean
+        If blnApart Then Return False
+        Dim psiTest As New ProcessStartInfo("mono", """" & New Uri(Assembly.GetExecutingAssembly().CodeBase).LocalPath & """ " & objTest.GetType().FullName & " " & strTest)
+        psiTest.UseShellExecute = False
+        psiTest.RedirectStandardError = True
+        Dim sbError As New Text.StringBuilder
+        Dim prcTest As Process = Process.Start(psiTest)
+        AddHandler prcTest.ErrorDataReceived, Sub(sender, e) sbError.AppendLine(e.Data)
+        prcTest.BeginErrorReadLine()
+        If Not prcTest.WaitForExit(90000) Then
+            prcTest.Kill()
+            sbError.AppendLine("90 秒で終わりませんでした。")
+        End If
+        prcTest.WaitForExit()
+        Assert.True(prcTest.HasExited AndAlso prcTest.ExitCode = 0, sbError.ToString())
+        Return True
+    End Function
+
+    ' The process of its own: args are the test's class and method.
+    Public Sub Main(ByVal args() As String)
+        blnApart = True
+        For Each strFile As String In Directory.GetFiles(Application.StartupPath)
+            If strFile.EndsWith(".cfg") Or strFile.EndsWith(".log") Then File.Delete(strFile)
+        Next
+        Try
+            Dim objTest As Object = Activator.CreateInstance(Type.GetType(args(0)))
+            objTest.GetType().GetMethod(args(1)).Invoke(objTest, Nothing)
+        Catch ex As TargetInvocationException
+            Console.Error.WriteLine(ex.InnerException.ToString())
+            Environment.Exit(1)
+        End Try
+        Environment.Exit(0)
+    End Sub
+End Module
