@@ -31,7 +31,7 @@ Public Class frmNotification
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ' Closes without saving, so the file and the module variables keep their previous
         ' values.
-        Dispose()
+        Close()
     End Sub
 
     Private Sub btnReference_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReference.Click
