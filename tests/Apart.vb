@@ -1,3 +1,6 @@
+' The tests share the program's folder, so they run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs each test in a process of its own, as the program runs. Under Mono,
 ''' Application.StartupPath is the folder of the process's first program, where the program

@@ -15,7 +15,7 @@ Public Class StartTests
     <Fact>
     Public Sub Start_WithStartUpFlag_StartsMonitoring()
         If RunApart(Me) Then Exit Sub
-        File.WriteAllLines(Path.Combine(Application.StartupPath, "checkservers.cfg"), {"3", "True", "127.0.0.1:80"})
+        File.WriteAllLines(AppFile("checkservers.cfg"), {"3", "True", "127.0.0.1:80"})
         Dim frmStart As Form = StartMain()
         Assert.Empty(Boxes)
         Assert.True(Ctl(frmStart, "mnuStop").Enabled)
