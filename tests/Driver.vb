@@ -47,6 +47,14 @@ Module Driver
         Return GetType(frmMain).Assembly.GetType("SeSeChecker.Module1").GetField(strName).GetValue(Nothing)
     End Function
 
+    ' A port on 127.0.0.1 that nothing listens on.
+    Public Function ClosedPort() As Integer
+        Dim tcpFree As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        tcpFree.Start()
+        ClosedPort = CType(tcpFree.LocalEndpoint, Net.IPEndPoint).Port
+        tcpFree.Stop()
+    End Function
+
     Public Function AppFile(ByVal strName As String) As String
         Return Path.Combine(Application.StartupPath, strName)
     End Function
