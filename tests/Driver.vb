@@ -43,6 +43,15 @@ Module Driver
         If Not exSteps Is Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(exSteps).Throw()
     End Sub
 
+    ' Lets the program run until blnDone holds, for five seconds at most.
+    Public Sub WaitFor(ByVal blnDone As Func(Of Boolean))
+        Dim dtmEnd As Date = Now.AddSeconds(5)
+        While Not blnDone() And Now < dtmEnd
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+    End Sub
+
     Public Function Var(ByVal strName As String) As Object
         Return GetType(frmMain).Assembly.GetType("SeSeChecker.Module1").GetField(strName).GetValue(Nothing)
     End Function
@@ -56,7 +65,7 @@ Module Driver
     End Function
 
     Public Function AppFile(ByVal strName As String) As String
-        Return Path.Combine(Application.StartupPath, strName)
+        Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, strName)
     End Function
 
     Public Function LogLines() As String()
