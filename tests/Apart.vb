@@ -10,22 +10,32 @@
 Module Apart
     Private blnApart As Boolean
 
-    ' In the test host: runs the calling test again in a process of its own, fails with what it
-    ' wrote if it fails, and returns True. In that process: returns False.
-    Public Function RunApart(ByVal objTest As Object, <Runtime.CompilerServices.CallerMemberName> Optional ByVal strTest As String = Nothing) As Boolean
+    ' In the test host: runs the calling test again in a process of its own, beside the program
+    ' strBeside if one is named, fails with what it wrote if it fails, and returns True. In that
+    ' process: returns False.
+    Public Function RunApart(ByVal objTest As Object, Optional ByVal strBeside As String = Nothing, <Runtime.CompilerServices.CallerMemberName> Optional ByVal strTest As String = Nothing) As Boolean
         If blnApart Then Return False
+        Dim prcBeside As Process = Nothing
+        If Not strBeside Is Nothing Then
+            prcBeside = Process.Start(New ProcessStartInfo(strBeside) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+            Threading.Thread.Sleep(2000)
+        End If
         Dim psiTest As New ProcessStartInfo("mono", """" & New Uri(Assembly.GetExecutingAssembly().CodeBase).LocalPath & """ " & objTest.GetType().FullName & " " & strTest)
         psiTest.UseShellExecute = False
         psiTest.RedirectStandardError = True
+        psiTest.RedirectStandardOutput = True
         Dim sbError As New Text.StringBuilder
         Dim prcTest As Process = Process.Start(psiTest)
         AddHandler prcTest.ErrorDataReceived, Sub(sender, e) sbError.AppendLine(e.Data)
+        AddHandler prcTest.OutputDataReceived, Sub(sender, e) sbError.AppendLine(e.Data)
         prcTest.BeginErrorReadLine()
+        prcTest.BeginOutputReadLine()
         If Not prcTest.WaitForExit(90000) Then
             prcTest.Kill()
             sbError.AppendLine("90 秒で終わりませんでした。")
         End If
         prcTest.WaitForExit()
+        If Not prcBeside Is Nothing Then prcBeside.Kill()
         Assert.True(prcTest.HasExited AndAlso prcTest.ExitCode = 0, sbError.ToString())
         Return True
     End Function

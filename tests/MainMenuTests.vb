@@ -39,7 +39,8 @@ Public Class MainMenuTests
 
     <Fact>
     Public Sub TaskTray_HidesAndBringsBackTheWindow()
-        If RunApart(Me) Then Exit Sub
+        ' Mono minimizes a form only under a window manager: fluxbox, with its tray.
+        If RunApart(Me, "fluxbox") Then Exit Sub
         Dim frmStart As Form = StartMain()
         Dim nicTray As NotifyIcon = Ctl(frmStart, "NotifyIconMain")
         For Each actBack As Action In {Sub() Click(frmStart, "mnuWindowNormal"),
