@@ -51,6 +51,8 @@ Partial Public Class frmMain
         Catch ex As Exception
             strResult = "× " & CDate(Now) & " " & strHost & ":" & intPort & " に接続できませんでした。 エラー内容：" & ex.Message.ToString
             Return False
+        Finally
+            clnConnect.Close()
         End Try
     End Function
 
@@ -151,6 +153,7 @@ Partial Public Class frmMain
 			End If
 		Catch ex As Exception
 			' Values read before the failure stay set, and the rest keep their previous state.
+			If Not srLoad Is Nothing Then srLoad.Close()
 			MsgBox("エラーが発生しました。設定ファイルが壊れている可能性があります。" & vbCrLf & Application.StartupPath & " にある、*.cfgファイルを削除することで、復旧が見込めます。", MsgBoxStyle.OKOnly, "エラー")
 		End Try
 	End Sub

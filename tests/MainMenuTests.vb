@@ -35,6 +35,10 @@ Public Class MainMenuTests
         Assert.Matches("^○ .* 127\.0\.0\.1:" & intOpen & " に接続できました$", strLines(2))
         Assert.Matches("^× .* 127\.0\.0\.1:" & intClosed & " に接続できませんでした。 エラー内容：.+", strLines(3))
         Assert.EndsWith(" テスト終了 =========", strLines(4))
+        ' The check closes its connection: the listener's end reads end of stream, not a timeout.
+        Dim tcpAccepted As Net.Sockets.TcpClient = tcpOpen.AcceptTcpClient()
+        tcpAccepted.ReceiveTimeout = 5000
+        Assert.Equal(0, tcpAccepted.GetStream().Read(New Byte(0) {}, 0, 1))
     End Sub
 
     <Fact>
