@@ -120,7 +120,7 @@ Partial Public Class frmConfig
         Try
             If System.IO.File.Exists(strCheckserversFile) Then
                 FormClear()
-                Dim ConfStream As New StreamReader(strCheckserversFile, System.Text.Encoding.GetEncoding(932)) '設定情報読み込み宣言
+                Using ConfStream As New StreamReader(strCheckserversFile, System.Text.Encoding.GetEncoding(932)) '設定情報読み込み宣言
                 ' The Load handler writes these shared values as soon as the form opens, even if
                 ' the user then cancels. A line that fails conversion jumps to the Catch and
                 ' leaves the form partly filled.
@@ -133,6 +133,7 @@ Partial Public Class frmConfig
                     lstHostPort.Items.Add(ConfStream.ReadLine)
                 End While
                 ConfStream.Close()
+                End Using
             Else
                 FormClear()
                 txtHost.Text = "host.sampledomain.jp"
