@@ -40,9 +40,9 @@ Public Class frmNotification
             .Filter = "すべてのファイル(*.*)|*.*|サウンドファイル(*.wav)|*.wav"
             .FilterIndex = 2
             If .ShowDialog() = DialogResult.OK Then
-                ' Only ".wav" and ".WAV" match exactly, so a mixed-case ".Wav" is rejected. On
-                ' rejection the text box keeps its earlier path.
-                If Path.GetExtension(.FileName) = ".wav" Or Path.GetExtension(.FileName) = ".WAV" Then
+                ' The extension is compared in lower case, so ".wav", ".WAV" and ".Wav" all match.
+                ' On rejection the text box keeps its earlier path.
+                If LCase(Path.GetExtension(.FileName)) = ".wav" Then
                     txtSoundFile.Text = .FileName
                 Else
                     MsgBox("wavファイルを選択してください。", , "エラー")
