@@ -7,10 +7,7 @@ Module Module1
     '------------------変数の宣言---------------------
     ' 一般変数
     Public strCheckservers(0) As String                            ' 監視するサーバを格納する
-    ''' <summary>
-    ''' Declared as Double despite the prefix, so a fractional interval is kept.
-    ''' </summary>
-    Public intCheckTime As Double = 3     ' 監視間隔を格納する
+    Public dblCheckTime As Double = 3     ' 監視間隔を格納する
     Public blnStartUp As Boolean = False        ' 自動起動フラグを格納する
     Public strSoftName As String = "明日もきっと監視する"                  ' アプリケーション名を格納する
     Public strSoftVersion As String = "1.2.3"                 ' アプリケーションバージョンを格納する

@@ -80,18 +80,18 @@ Partial Public Class frmConfig
                 ' "1.2.3" throw and land in the Catch, which also resets the interval to 3
                 ' minutes. Valid range is 0.02 to 99999 minutes.
                 If txtCheckTime.Text.ToString >= 0.02 And txtCheckTime.Text.ToString <= 99999 Then
-                    intCheckTime = CDbl(txtCheckTime.Text.ToString)
+                    dblCheckTime = CDbl(txtCheckTime.Text.ToString)
                 Else
                     txtCheckTime.Text = 3
-                    intCheckTime = CDbl(txtCheckTime.Text.ToString)
+                    dblCheckTime = CDbl(txtCheckTime.Text.ToString)
                     MessageBox.Show("チェック間隔の指定が不適切です。間隔を[3分]に自動修正しました。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
             Catch ex As Exception
                 txtCheckTime.Text = 3
-                intCheckTime = CDbl(txtCheckTime.Text.ToString)
+                dblCheckTime = CDbl(txtCheckTime.Text.ToString)
                 MessageBox.Show("チェック間隔の指定が不適切です。間隔を[3分]に自動修正しました。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
-            ConfStream.WriteLine(intCheckTime)       'チェック間隔を書き込む
+            ConfStream.WriteLine(dblCheckTime)       'チェック間隔を書き込む
             blnStartUp = chkStartUp.Checked           'チェックボックスの状態をもらう
             ConfStream.WriteLine(blnStartUp)          'チェックボックスの状態を書き込む
             ' This gives Count + 1 slots, so the last slot stays Nothing.
@@ -124,8 +124,8 @@ Partial Public Class frmConfig
                 ' The Load handler writes these shared values as soon as the form opens, even if
                 ' the user then cancels. A line that fails conversion jumps to the Catch and
                 ' leaves the form partly filled.
-                intCheckTime = ConfStream.ReadLine           'チェック間隔を読み込む
-                txtCheckTime.Text = intCheckTime             'チェック間隔に値をセット
+                dblCheckTime = ConfStream.ReadLine           'チェック間隔を読み込む
+                txtCheckTime.Text = dblCheckTime             'チェック間隔に値をセット
                 blnStartUp = ConfStream.ReadLine             'チェックボックスの状態を読み込む
                 chkStartUp.Checked = blnStartUp              'チェックボックスに値をセット
                 ' Every remaining line, blank ones included, becomes a list entry.
@@ -138,7 +138,7 @@ Partial Public Class frmConfig
                 FormClear()
                 txtHost.Text = "host.sampledomain.jp"
                 txtPort.Text = "80"
-                txtCheckTime.Text = intCheckTime
+                txtCheckTime.Text = dblCheckTime
             End If
         Catch ex As Exception
             MsgBox("エラーが発生しました。設定ファイルが壊れている可能性があります。" & vbNewLine & Application.StartupPath & " にある、*.cfgファイルを削除することで、復旧が見込めます。", MsgBoxStyle.OKOnly, "エラー")

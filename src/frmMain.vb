@@ -116,7 +116,7 @@ Partial Public Class frmMain
 				' ファイルを開く
 				srLoad = New System.IO.StreamReader(strCheckserversFile, System.Text.Encoding.GetEncoding(932))
 				' 読み込む
-				intCheckTime = srLoad.ReadLine
+				dblCheckTime = srLoad.ReadLine
 				blnStartUp = srLoad.ReadLine
 				' EOFまで値を取得
 				While srLoad.Peek > -1
@@ -302,7 +302,7 @@ Partial Public Class frmMain
 
 	Private Sub WatchStart()
 		' The setting is in minutes. 3 minutes gives 180000 ms, the designer default.
-		tmrCheck.Interval = intCheckTime * 60000
+		tmrCheck.Interval = dblCheckTime * 60000
 		tmrCheck.Enabled = True
 		FormRefresh()
 		LogWrite("◆ " & CDate(Now) & " 監視を開始しました。")
