@@ -19,7 +19,7 @@ Partial Public Class frmConfig
             Exit Sub
         End If
         Dim i As Integer
-        Dim j As Long = CLng(txtPort.Text.ToString)
+        Dim j As Long = CLng(txtPort.Text)
         If j < 1 Or j > 65535 Then
             MsgBox("ポート番号は、1～65535 の間で指定してください。", MsgBoxStyle.Information, "通知")
             txtPort.Text = "1"
@@ -29,7 +29,7 @@ Partial Public Class frmConfig
         For i = 0 To lstHostPort.Items.Count - 1
             lstHostPort.SelectedIndex = i
             ' The match is on the exact text, so a different letter case counts as a new entry.
-            If lstHostPort.SelectedItem = txtHost.Text.ToString & ":" & txtPort.Text.ToString Then
+            If lstHostPort.SelectedItem = txtHost.Text & ":" & txtPort.Text Then
                 flgAlready = True
             End If
         Next i
@@ -37,7 +37,7 @@ Partial Public Class frmConfig
             MsgBox("すでに登録されています。", MsgBoxStyle.Critical, "エラー")
             Exit Sub
         Else
-            lstHostPort.Items.Add(txtHost.Text.ToString & ":" & txtPort.Text.ToString)
+            lstHostPort.Items.Add(txtHost.Text & ":" & txtPort.Text)
             txtHost.Text = ""
             txtPort.Text = ""
             lstHostPort.SelectedIndex = lstHostPort.Items.Count - 1
@@ -79,16 +79,16 @@ Partial Public Class frmConfig
                 ' Comparing the text with a number converts it to Double first, so "", "." or
                 ' "1.2.3" throw and land in the Catch, which also resets the interval to 3
                 ' minutes. Valid range is 0.02 to 99999 minutes.
-                If txtCheckTime.Text.ToString >= 0.02 And txtCheckTime.Text.ToString <= 99999 Then
-                    dblCheckTime = CDbl(txtCheckTime.Text.ToString)
+                If txtCheckTime.Text >= 0.02 And txtCheckTime.Text <= 99999 Then
+                    dblCheckTime = CDbl(txtCheckTime.Text)
                 Else
                     txtCheckTime.Text = 3
-                    dblCheckTime = CDbl(txtCheckTime.Text.ToString)
+                    dblCheckTime = CDbl(txtCheckTime.Text)
                     MessageBox.Show("チェック間隔の指定が不適切です。間隔を[3分]に自動修正しました。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
             Catch ex As Exception
                 txtCheckTime.Text = 3
-                dblCheckTime = CDbl(txtCheckTime.Text.ToString)
+                dblCheckTime = CDbl(txtCheckTime.Text)
                 MessageBox.Show("チェック間隔の指定が不適切です。間隔を[3分]に自動修正しました。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
             ConfStream.WriteLine(dblCheckTime)       'チェック間隔を書き込む

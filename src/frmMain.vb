@@ -24,7 +24,7 @@ Partial Public Class frmMain
 			tmrCheck.Enabled = False
 			Me.Text = strSoftName
 			NotifyIconMain.Text = strSoftName
-			LogWrite("◆ " & CDate(Now) & " プログラムが起動されました。")
+			LogWrite("◆ " & Now & " プログラムが起動されました。")
 			LoadConfig()
 			FormRefresh()
             ' Length 1 means only the trailing empty slot exists, so no host lines were read.
@@ -46,10 +46,10 @@ Partial Public Class frmMain
         Dim clnConnect As New Net.Sockets.TcpClient
         Try
             clnConnect.Connect(strHost, intPort)
-            strResult = "○ " & CDate(Now) & " " & strHost & ":" & intPort & " に接続できました"
+            strResult = "○ " & Now & " " & strHost & ":" & intPort & " に接続できました"
             Return True
         Catch ex As Exception
-            strResult = "× " & CDate(Now) & " " & strHost & ":" & intPort & " に接続できませんでした。 エラー内容：" & ex.Message.ToString
+            strResult = "× " & Now & " " & strHost & ":" & intPort & " に接続できませんでした。 エラー内容：" & ex.Message
             Return False
         Finally
             clnConnect.Close()
@@ -171,9 +171,9 @@ Partial Public Class frmMain
 			mlMail.Headers.Add("X-Mailer", "SeSeChecker " & strSoftVersion & " by alneria")
 			System.Web.Mail.SmtpMail.SmtpServer = strSMTPServer
 			System.Web.Mail.SmtpMail.Send(mlMail)
-			LogWrite("◆ " & CDate(Now) & " NGメールを送信しました。 宛先：" & strRecipient)
+			LogWrite("◆ " & Now & " NGメールを送信しました。 宛先：" & strRecipient)
 		Catch ex As Exception
-			LogWrite("◆ " & CDate(Now) & " NGメール送信中に、エラーが発生しました。通知設定を見直してください。")
+			LogWrite("◆ " & Now & " NGメール送信中に、エラーが発生しました。通知設定を見直してください。")
 		End Try
 	End Sub
 
@@ -245,9 +245,9 @@ Partial Public Class frmMain
 	End Sub
 
 	Private Sub mnuTest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTest.Click
-		LogWrite("◆ " & CDate(Now) & " ========= テスト開始 =========")
+		LogWrite("◆ " & Now & " ========= テスト開始 =========")
 		CheckMain()
-		LogWrite("◆ " & CDate(Now) & " ========= テスト終了 =========")
+		LogWrite("◆ " & Now & " ========= テスト終了 =========")
 	End Sub
 
 	Private Sub mnuEnd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuEnd.Click
@@ -273,7 +273,7 @@ Partial Public Class frmMain
 		strLogFile = Application.StartupPath & "\sesechecker" & Now.Year & Format(Now.Month, "00") & Format(Now.Day, "00") & ".log"
 		' 書き込む
 		Dim swLog As New System.IO.StreamWriter(strLogFile, True, System.Text.Encoding.GetEncoding(932))
-		swLog.WriteLine("◆ " & CDate(Now) & " プログラムが終了されました。")
+		swLog.WriteLine("◆ " & Now & " プログラムが終了されました。")
 		swLog.Close()
 		End
 	End Sub
@@ -305,13 +305,13 @@ Partial Public Class frmMain
 		tmrCheck.Interval = dblCheckTime * 60000
 		tmrCheck.Enabled = True
 		FormRefresh()
-		LogWrite("◆ " & CDate(Now) & " 監視を開始しました。")
+		LogWrite("◆ " & Now & " 監視を開始しました。")
 	End Sub
 
 	Private Sub WatchStop()
 		tmrCheck.Enabled = False
 		FormRefresh()
-		LogWrite("◆ " & CDate(Now) & " 監視を停止しました。")
+		LogWrite("◆ " & Now & " 監視を停止しました。")
 	End Sub
 
 	Private Sub mnuWindowNormal_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuWindowNormal.Click

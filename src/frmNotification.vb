@@ -55,12 +55,12 @@ Public Class frmNotification
 
     Private Sub FormToVariables()
         blnNGSound = chbNGSound.Checked
-        strSoundFile = txtSoundFile.Text.ToString
+        strSoundFile = txtSoundFile.Text
         blnNGMail = chbNGMail.Checked
-        strSender = txtSender.Text.ToString
-        strRecipient = txtRecipient.Text.ToString
-        strSMTPServer = txtSMTPServer.Text.ToString
-        strSubject = txtSubject.Text.ToString
+        strSender = txtSender.Text
+        strRecipient = txtRecipient.Text
+        strSMTPServer = txtSMTPServer.Text
+        strSubject = txtSubject.Text
 
     End Sub
 
@@ -129,12 +129,12 @@ Public Class frmNotification
         ' Seven values, one per line, in this fixed order; the booleans become "True" or
         ' "False". A line break typed into a field would shift every later value.
         obj_StreamWriter.WriteLine(chbNGSound.Checked)
-        obj_StreamWriter.WriteLine(txtSoundFile.Text.ToString)
+        obj_StreamWriter.WriteLine(txtSoundFile.Text)
         obj_StreamWriter.WriteLine(chbNGMail.Checked)
-        obj_StreamWriter.WriteLine(txtSender.Text.ToString)
-        obj_StreamWriter.WriteLine(txtRecipient.Text.ToString)
-        obj_StreamWriter.WriteLine(txtSMTPServer.Text.ToString)
-        obj_StreamWriter.WriteLine(txtSubject.Text.ToString)
+        obj_StreamWriter.WriteLine(txtSender.Text)
+        obj_StreamWriter.WriteLine(txtRecipient.Text)
+        obj_StreamWriter.WriteLine(txtSMTPServer.Text)
+        obj_StreamWriter.WriteLine(txtSubject.Text)
 
         obj_StreamWriter.Close()
 
@@ -149,10 +149,10 @@ Public Class frmNotification
         Try
             ' An empty or missing path gives False here and shows the message instead of
             ' playing.
-            If System.IO.File.Exists(txtSoundFile.Text.ToString) = True Then
+            If System.IO.File.Exists(txtSoundFile.Text) = True Then
                 ' &H20001 combines the file-name and asynchronous flags, so the call returns
                 ' at once while the sound plays.
-                rtncode = PlaySoundFromFile(txtSoundFile.Text.ToString, _
+                rtncode = PlaySoundFromFile(txtSoundFile.Text, _
                                IntPtr.Zero, &H20001)
             Else
                 MsgBox("サウンドファイルが見つかりません。", , "エラー")
