@@ -74,7 +74,6 @@ Partial Public Class frmConfig
             ' start-up flag, then one host:port per line, and the Load handler reads it back in
             ' that same order.
             Dim ConfStream As New StreamWriter(strCheckserversFile, False, System.Text.Encoding.GetEncoding(932)) '設定情報書き込み宣言
-            i = 0
             Try
                 ' Comparing the text with a number converts it to Double first, so "", "." or
                 ' "1.2.3" throw and land in the Catch, which also resets the interval to 3
@@ -97,7 +96,7 @@ Partial Public Class frmConfig
             ' This gives Count + 1 slots, so the last slot stays Nothing.
             ReDim strCheckservers(lstHostPort.Items.Count)
             'ファイルに書き込み
-            For i = i To lstHostPort.Items.Count - 1
+            For i = 0 To lstHostPort.Items.Count - 1
                 lstHostPort.SelectedIndex = i
                 ConfStream.WriteLine(lstHostPort.SelectedItem)       '選択された値を書き込む
                 strCheckservers(i) = CType(lstHostPort.SelectedItem, String)

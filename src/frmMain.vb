@@ -90,10 +90,9 @@ Partial Public Class frmMain
 			If blnNGSound = True Then
 				If blnResult = False Then
 					If System.IO.File.Exists(strSoundFile) Then
-						Dim lngReturn As Integer
 						' &H20001 is SND_FILENAME or SND_ASYNC, so the sound plays from the file
 						' without holding up the loop.
-						lngReturn = PlaySoundFromFile(strSoundFile, IntPtr.Zero, &H20001)
+						PlaySoundFromFile(strSoundFile, IntPtr.Zero, &H20001)
 					Else
 						Beep()
 					End If

@@ -145,14 +145,13 @@ Public Class frmNotification
     End Sub
 
     Private Sub btnPlay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPlay.Click
-        Dim rtncode As Integer
         Try
             ' An empty or missing path gives False here and shows the message instead of
             ' playing.
             If System.IO.File.Exists(txtSoundFile.Text) = True Then
                 ' &H20001 combines the file-name and asynchronous flags, so the call returns
                 ' at once while the sound plays.
-                rtncode = PlaySoundFromFile(txtSoundFile.Text, _
+                PlaySoundFromFile(txtSoundFile.Text, _
                                IntPtr.Zero, &H20001)
             Else
                 MsgBox("サウンドファイルが見つかりません。", , "エラー")
