@@ -19,8 +19,8 @@ Partial Public Class frmConfig
             Exit Sub
         End If
         Dim i As Integer
-        Dim j As Long = CLng(txtPort.Text)
-        If j < 1 Or j > 65535 Then
+        Dim lngPort As Long = CLng(txtPort.Text)
+        If lngPort < 1 Or lngPort > 65535 Then
             MsgBox("ポート番号は、1～65535 の間で指定してください。", MsgBoxStyle.Information, "通知")
             txtPort.Text = "1"
             Exit Sub
