@@ -1,4 +1,4 @@
-' Job 2: 設定 > 監視設定 (frmConfig).
+' 設定 > 監視設定 (frmConfig).
 Public Class ConfigTests
     <Fact>
     Public Sub Config_OK_SavesHostsAndReopensWithThem()

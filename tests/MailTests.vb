@@ -1,4 +1,4 @@
-' Job 7: alert by mail, to an SMTP receiver on this machine (netDumbster, in the test's process).
+' Alert by mail, to an SMTP receiver on this machine (netDumbster, in the test's process).
 Public Class MailTests
     <Fact>
     Public Sub FailedCheck_WithMail_SendsOrLogsTheError()

@@ -1,4 +1,4 @@
-' Jobs 4, 5, 8, 9 and 10, through frmMain's menus.
+' Start and stop monitoring, test run, task tray, version information and exit, through frmMain's menus.
 Public Class MainMenuTests
     <Fact>
     Public Sub StartStop_RunsRoundsOnTheTimer()

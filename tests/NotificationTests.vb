@@ -1,4 +1,4 @@
-' Job 3: 設定 > 通知設定 (frmNotification).
+' 設定 > 通知設定 (frmNotification).
 Public Class NotificationTests
     Private ReadOnly strSaved() As String = {"False", "/tmp/a.wav", "True", "me@localhost", "a@example.com;b@example.com", "localhost", "件名"}
 

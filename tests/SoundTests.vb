@@ -1,4 +1,4 @@
-' Jobs 6 (alert by sound) and 3 (再生 in 通知設定), through the stand-in in stubs/.
+' Alert by sound, and 再生 in 通知設定, through the stand-in in stubs/.
 Public Class SoundTests
     <Fact>
     Public Sub FailedCheck_WithSound_PlaysAndEndsTheRound()

@@ -1,4 +1,4 @@
-' Job 1: the start.
+' The start.
 Public Class StartTests
     <Fact>
     Public Sub Start_WithoutHosts_LogsStartAndShowsNotice()
